@@ -3,6 +3,7 @@ using System.IO;
 using System.Windows.Forms;
 using System.Security.Cryptography.X509Certificates;
 using Galdador.IntegracaoEnvioTISS;
+using wsEnvioTISSZip = Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip;
 using System.Text;
 
 namespace Galdador.EnvioTISS

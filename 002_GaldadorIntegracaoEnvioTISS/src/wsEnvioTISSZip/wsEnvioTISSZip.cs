@@ -83,6 +83,86 @@ namespace Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip {
         /// <remarks/>
         [System.Runtime.Serialization.EnumMemberAttribute()]
         PROTOCOLO_RECEBIMENTO_ANEXO,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        mensagemTISS,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlAutorizarGuiaFracionada,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlVerificarBeneficiario,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlVerificarExecutante,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarInternacao,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarProrrogacaoInternacao,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarSituacaoAtual,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlStatusAutorizacao,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlCancelarGuia,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlDiariasAcompanhanteSolicitar,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarStatusProtocolo,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlTabelasGERAIS,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarSituacaoConta,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlSolicitarStatusProtocoloPrestadorGenerico,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlAutorizarProcedimentosEletivos,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlAutorizarSolicitarProrrogacaoGuiasSADT,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlAutoriarSolicitarRecursoGuiasSADT,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlStatusAutorizacaoOperadora,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlEnvioLote,
+        
+        /// <remarks/>
+        [System.Runtime.Serialization.EnumMemberAttribute()]
+        xmlGuiaCobrancaLiminar,
     }
 }
 namespace Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip {
@@ -388,5 +468,19 @@ namespace Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip {
         public tissTransmiteMensagemZIPHttpPostClient(System.ServiceModel.Channels.Binding binding, System.ServiceModel.EndpointAddress remoteAddress) : 
                 base(binding, remoteAddress) {
         }
+    }
+}
+namespace Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip {
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://www.ans.gov.br/tiss/ws/tipos/tissTransmiteMensagemZIP/v20201", ConfigurationName="wsEnvioTISSZip.tissTransmiteMensagemZIPHttpGet")]
+    public interface tissTransmiteMensagemZIPHttpGet {
+    }
+}
+namespace Galdador.IntegracaoEnvioTISS.wsEnvioTISSZip {
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "3.0.0.0")]
+    [System.ServiceModel.ServiceContractAttribute(Namespace="http://www.ans.gov.br/tiss/ws/tipos/tissTransmiteMensagemZIP/v20201", ConfigurationName="wsEnvioTISSZip.tissTransmiteMensagemZIPHttpPost")]
+    public interface tissTransmiteMensagemZIPHttpPost {
     }
 }
