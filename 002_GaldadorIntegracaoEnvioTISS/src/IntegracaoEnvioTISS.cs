@@ -39,10 +39,9 @@ namespace Galdador.IntegracaoEnvioTISS
                 xmlTISS.RemoveChild(xmlTISS.FirstChild);
 
                 //Verifica se realiza a assinatura com o certificado
-                if (flArqDSig)
+                if (flArqDSig || flDirDSig)
                 {
-                    // Signing with the certificate needs both flags set; either one alone does
-                    // nothing.
+                    // Either signing flag (file or folder) lets the chosen signer sign.
                     if (flCertAssina)
                     {
                         //Assina o XML
@@ -51,7 +50,7 @@ namespace Galdador.IntegracaoEnvioTISS
                 }
 
                 //Verifica se realiza a assinatura com o token
-                if (flDirDSig)
+                if (flArqDSig || flDirDSig)
                 {
                     // When both signing paths are enabled the document is signed twice,
                     // certificate first, token second.

@@ -22,7 +22,7 @@ Public Class ComRegistration
                 oMisc.SetValue("", MiscStatus)
             End Using
             Using oTypeLib As RegistryKey = oKey.CreateSubKey("TypeLib")
-                oTypeLib.SetValue("", Marshal.GetTypeLibGuidForAssembly(t.Assembly).ToString("B").ToUpper())
+                oTypeLib.SetValue("", "{" & CType(Attribute.GetCustomAttribute(t.Assembly, GetType(GuidAttribute)), GuidAttribute).Value.ToUpper() & "}")
             End Using
             Using oVersion As RegistryKey = oKey.CreateSubKey("Version")
                 Dim v As Version = t.Assembly.GetName().Version

@@ -16,7 +16,7 @@ namespace Galdador.CertificadoToken
         {
             X509Store store = new X509Store(StoreName.My, StoreLocation.CurrentUser);
             store.Open(OpenFlags.ReadOnly);
-            X509Certificate2Collection certificados = store.Certificates;
+            X509Certificate2Collection certificados = new X509Certificate2Collection(store.Certificates);
             store.Close();
 
             // X509Certificate2UI não existe no Mono, por isso a janela é montada aqui.
