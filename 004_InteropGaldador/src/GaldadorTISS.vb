@@ -310,7 +310,16 @@ Public Class Signer
         '  Create CmsProcessableByteArray object from inputBytes
         Dim cmsContent As New CmsProcessableByteArray(inputBytes)
 
-        Return Nothing
+        '  Sign with the certificate's private key, the certificate included
+        Dim bcCert As Org.BouncyCastle.X509.X509Certificate = Org.BouncyCastle.Security.DotNetUtilities.FromX509Certificate(Cert)
+        Dim oGenerator As New CmsSignedDataGenerator()
+        oGenerator.AddSigner(Org.BouncyCastle.Security.DotNetUtilities.GetKeyPair(Cert.PrivateKey).Private, bcCert, CmsSignedDataGenerator.DigestSha256)
+        oGenerator.AddCertificates(Org.BouncyCastle.X509.Store.X509StoreFactory.Create("Certificate/Collection", New Org.BouncyCastle.X509.Store.X509CollectionStoreParameters(New Object() {bcCert})))
+
+        '  Attached signature: the content travels inside it
+        Dim oSignedData As CmsSignedData = oGenerator.Generate(cmsContent, True)
+
+        Return System.Text.Encoding.Default.GetString(oSignedData.GetEncoded())
 
     End Function
 
