@@ -5,7 +5,7 @@
 #   stubs/run.sh exemplo ARGS...   the same, then runs the InteropGaldador host example with ARGS
 set -euo pipefail
 cd "$(dirname "$0")/.."
-export GALDADOR_CERTS="${GALDADOR_CERTS:-/var/lib/galdador-stubs}" LANG=pt_BR.ISO-8859-1 MONO_IOMAP=all DOTNET_CLI_UI_LANGUAGE=en
+export GALDADOR_CERTS="${GALDADOR_CERTS:-/var/lib/galdador-stubs}" LANG=pt_BR.ISO-8859-1 DOTNET_CLI_UI_LANGUAGE=en
 stubs/setup.sh
 dotnet build Galdador.slnx -nologo -v q
 dotnet stubs/TissZipStandIn/bin/Debug/net10.0/TissZipStandIn.dll "$GALDADOR_CERTS/servidor.pfx" galdador &

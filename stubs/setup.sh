@@ -3,7 +3,8 @@
 # - points wsp.orizonbrasil.com.br at this machine (/etc/hosts);
 # - makes, with openssl, a root CA trusted by Mono, the stand-in's server certificate issued by it,
 #   and a stand-in for the plugged-in token: a certificate issued by the same CA, with its private
-#   key, in the current user's personal store for Mono (token.pfx, password "galdador");
+#   key, in the current user's personal store for Mono (token.pfx, password "galdador"), and an
+#   empty CRL of the CA in the user's CA store;
 # - makes the pt_BR.ISO-8859-1 locale (Encoding.Default 1252, as on the Windows hosts).
 # The files go to $GALDADOR_CERTS (default /var/lib/galdador-stubs).
 set -euo pipefail
@@ -33,9 +34,14 @@ extendedKeyUsage=serverAuth"
   emite token "/O=Galdador/CN=Token Galdador" \
     "keyUsage=critical,digitalSignature,nonRepudiation,keyEncipherment
 extendedKeyUsage=clientAuth,emailProtection"
+  # An empty CRL of the CA, so Mono's chain checks find the token's revocation status.
+  : > index.txt
+  printf '[ca]\ndefault_ca=d\n[d]\ndatabase=index.txt\ndefault_md=sha256\ndefault_crl_days=3650\ncrl_extensions=e\n[e]\nauthorityKeyIdentifier=keyid:always\n' > ca.cnf
+  openssl ca -gencrl -config ca.cnf -keyfile ca.key -cert ca.pem 2>/dev/null | openssl crl -outform DER -out ca.crl
 fi
 
 cert-sync --quiet --user ca.pem
+certmgr -add -crl CA ca.crl >/dev/null
 # certmgr lists serial numbers in reversed byte order
 serial=$(openssl x509 -in token.pem -noout -serial | cut -d= -f2 | fold -w2 | tac | tr -d '\n')
 if ! certmgr -list -c My 2>/dev/null | grep -qi "Serial Number: *$serial"; then
