@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 ''' </summary>
 Public Class ComRegistration
 
-    ' OLEMISC_RECOMPOSEONRESIZE, CANTLINKINSIDE, INSIDEOUT, ACTIVATEWHENVISIBLE, SETCLIENTSITEFIRST
+    ' OLEMISC_RECOMPOSEONRESIZE, INSIDEOUT, ACTIVATEWHENVISIBLE, SETCLIENTSITEFIRST
     Private Const MiscStatus As String = "131457"
 
     Private Shared Function ClsidKey(ByVal t As Type) As String
