@@ -1,4 +1,5 @@
 using System;
+using System.Configuration;
 using System.Net;
 using System.Net.Security;
 using System.Security.Cryptography.X509Certificates;
@@ -9,7 +10,8 @@ namespace Galdador.CertificadoAutoGerado
     {
         public static void ValidaCeriticadoAutoGerador()
         {
-            string names = "comma separated list of CN names that should pass - use App.config to store this";
+            // comma separated list of CN names that should pass, from App.config
+            string names = ConfigurationManager.AppSettings["NomesCertificadoAutoGerado"];
 
             if (!String.IsNullOrEmpty(names))
             {
@@ -30,8 +32,7 @@ namespace Galdador.CertificadoAutoGerado
             // if only the chain isn't trusted, check if it has the right name
             if (sslPolicyErrors == SslPolicyErrors.RemoteCertificateChainErrors && certificate != null && !String.IsNullOrEmpty(certificate.Issuer))
             {
-                string names =
-                       "comma separated list of CN names that should pass - use App.config to store this";
+                string names = ConfigurationManager.AppSettings["NomesCertificadoAutoGerado"];
 
                 if (!String.IsNullOrEmpty(names))
                 {
@@ -63,7 +64,8 @@ namespace Galdador.CertificadoAutoGerado
         static bool ValidateIfKnownCertificateName(X509Certificate certificate,
                   string certName)
         {
-            return true;
+            return String.Equals(new X509Certificate2(certificate).GetNameInfo(X509NameType.SimpleName, false),
+                certName.Trim(), StringComparison.OrdinalIgnoreCase);
         }
     }
 }

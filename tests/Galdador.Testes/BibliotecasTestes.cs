@@ -1,5 +1,6 @@
 using System.Net;
 using System.Net.Security;
+using System.Security.Cryptography.X509Certificates;
 using System.Xml;
 using System.Security.Cryptography.Xml;
 using Xunit;
@@ -35,11 +36,13 @@ namespace Galdador.Testes
         }
 
         [Fact]
-        public void CertificadoAutoGerado_aceita_so_cadeia_nao_confiavel()
+        public void CertificadoAutoGerado_aceita_so_cadeia_nao_confiavel_de_nome_configurado()
         {
             CertificadoAutoGerado.CertificadoAutoGerado.ValidaCeriticadoAutoGerador();
             RemoteCertificateValidationCallback cb = ServicePointManager.ServerCertificateValidationCallback;
-            Assert.True(cb(null, Apoio.Token, null, SslPolicyErrors.RemoteCertificateChainErrors));
+            X509Certificate2 servidor = new X509Certificate2(System.IO.Path.Combine(Apoio.Pasta, "servidor.pem"));
+            Assert.True(cb(null, servidor, null, SslPolicyErrors.RemoteCertificateChainErrors));
+            Assert.False(cb(null, Apoio.Token, null, SslPolicyErrors.RemoteCertificateChainErrors));
             Assert.True(cb(null, Apoio.Token, null, SslPolicyErrors.None));
             Assert.False(cb(null, Apoio.Token, null, SslPolicyErrors.RemoteCertificateNameMismatch));
         }
