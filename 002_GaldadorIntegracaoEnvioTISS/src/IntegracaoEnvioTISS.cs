@@ -34,9 +34,9 @@ namespace Galdador.IntegracaoEnvioTISS
                 xmlTISS.PreserveWhitespace = true;
                 xmlTISS.XmlResolver = null;
                 xmlTISS.Load(msgTISS);
-                // Drops the first node, expected to be the XML declaration; if the file has none,
-                // the root element is removed instead.
-                xmlTISS.RemoveChild(xmlTISS.FirstChild);
+                // Drops the XML declaration, if the file has one.
+                if (xmlTISS.FirstChild is XmlDeclaration)
+                    xmlTISS.RemoveChild(xmlTISS.FirstChild);
 
                 //Verifica se realiza a assinatura com o certificado
                 if (flArqDSig || flDirDSig)

@@ -10,8 +10,8 @@ namespace Galdador.EnvioTISS
 
         public string listarCerticados()
         {
-            // A null result means no certificate was picked. In that case tokenPath keeps its
-            // earlier value.
+            // A null result means no certificate was picked. In that case tokenPath is cleared
+            // too, so enviarArquivo asks for a token again.
             certToken = CertificadoToken.CertificadoToken.AddSigner();
             if (certToken != null)
             {
@@ -22,6 +22,7 @@ namespace Galdador.EnvioTISS
             }
             else
             {
+                tokenPath = null;
                 return "Token não escolhido";
             }
         }
@@ -107,9 +108,8 @@ namespace Galdador.EnvioTISS
             }
 
             // The token check runs after the type is resolved, so an unknown type name never turns
-            // into an error. Only tokenPath is tested. It is set solely when listarCerticados
-            // picks a certificate, and it is not cleared when a later pick returns null, so
-            // certToken can be null here while tokenPath still holds the earlier subject.
+            // into an error. Only tokenPath is tested. listarCerticados sets it with certToken and
+            // clears it when a later pick returns null.
             if (String.IsNullOrEmpty(tokenPath))
             {
                 return "O Token deve ser escolhido";

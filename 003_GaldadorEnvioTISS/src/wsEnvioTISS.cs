@@ -103,9 +103,8 @@ namespace Galdador.EnvioTISS
                     MessageBox.Show("A Senha do Certificado deve ser informada");
                     return;
                 }
-                // This runs before the try block. A wrong password or an unreadable file throws
-                // out of the handler instead of reaching the message box below.
-                certFiles = new X509Certificate2(tbCertificadoPath.Text, tbCertificadoSenha.Text);
+                if (!carregaCertificado())
+                    return;
             }
             else
             {
@@ -144,7 +143,8 @@ namespace Galdador.EnvioTISS
                     }
                     // Loads the same file and password as the channel step, so one certificate
                     // serves both roles.
-                    certFiles = new X509Certificate2(tbCertificadoPath.Text, tbCertificadoSenha.Text);
+                    if (!carregaCertificado())
+                        return;
                 }
                 else if (chkTokenAssinatura.Checked)
                 {
@@ -229,9 +229,8 @@ namespace Galdador.EnvioTISS
                     MessageBox.Show("A Senha do Certificado deve ser informada");
                     return;
                 }
-                // This runs outside the try block, so a failure to load the certificate is not
-                // turned into a message box.
-                certFiles = new X509Certificate2(tbCertificadoPath.Text, tbCertificadoSenha.Text);
+                if (!carregaCertificado())
+                    return;
             }
             else
             {
@@ -266,7 +265,8 @@ namespace Galdador.EnvioTISS
                         MessageBox.Show("Informe a senha do certificado!");
                         return;
                     }
-                    certFiles = new X509Certificate2(tbCertificadoPath.Text, tbCertificadoSenha.Text);
+                    if (!carregaCertificado())
+                        return;
                 }
                 else if (chkTokenAssinatura.Checked)
                 {
@@ -315,6 +315,21 @@ namespace Galdador.EnvioTISS
             } catch (Exception ex)
             {
                 MessageBox.Show(ex.Message);
+            }
+        }
+
+        // Carrega certFiles do arquivo e da senha escolhidos; uma falha vira mensagem e false.
+        private bool carregaCertificado()
+        {
+            try
+            {
+                certFiles = new X509Certificate2(tbCertificadoPath.Text, tbCertificadoSenha.Text);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                MessageBox.Show(ex.Message);
+                return false;
             }
         }
 

@@ -276,9 +276,10 @@ Public Class GaldadorTISS
         XmlDoc.XmlResolver = Nothing
         XmlDoc.PreserveWhitespace = True
         XmlDoc.LoadXml(msgTISS)
-        ' msgTISS must begin with an XML declaration; otherwise whatever node comes first,
-        ' possibly the root element, is removed.
-        XmlDoc.RemoveChild(XmlDoc.FirstChild)
+        ' Drops the XML declaration, if msgTISS has one.
+        If TypeOf XmlDoc.FirstChild Is XmlDeclaration Then
+            XmlDoc.RemoveChild(XmlDoc.FirstChild)
+        End If
 
         If flArqDSig Then
             ' Signing happens after the declaration is removed and before compression, so the

@@ -38,6 +38,15 @@ namespace Galdador.Testes
             return mensagem();
         }
 
+        string ProcessarDiretorio()
+        {
+            Func<string> mensagem = Apoio.LerMensagem();
+            typeof(wsEnvioTISS).GetMethod("btn_Processar_Click", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(form, new object[] { null, EventArgs.Empty });
+            Application.DoEvents();
+            return mensagem();
+        }
+
         [Fact]
         public void Abrir_token_mostra_o_Subject_e_cancelar_limpa()
         {
@@ -83,6 +92,9 @@ namespace Galdador.Testes
             form.tbArquivo.Text = Apoio.MensagemTISS();
 
             Assert.Equal("A Senha do Certificado deve ser informada", EnviarArquivo());
+            Apoio.Campo<TextBox>(form, "tbCertificadoSenha").Text = "errada";
+            Assert.NotNull(EnviarArquivo());
+            Assert.False(File.Exists(xmlXml));
             Apoio.Campo<TextBox>(form, "tbCertificadoSenha").Text = Apoio.Senha;
             Assert.Null(EnviarArquivo());
             string recibo = File.ReadAllText(xmlXml);
@@ -100,13 +112,14 @@ namespace Galdador.Testes
             EscolherToken(true);
             Apoio.Campo<TextBox>(form, "tbPathDiretorio").Text = pasta;
             Apoio.Campo<ComboBox>(form, "cbDirProtocolo").SelectedItem = st_tipoTransacao.mensagemTISS;
+            CheckBox canal = Apoio.Campo<CheckBox>(form, "chkCertificadoCanal");
+            canal.Checked = true;
+            form.tbCertificadoPath.Text = Path.Combine(Apoio.Pasta, "token.pfx");
+            Apoio.Campo<TextBox>(form, "tbCertificadoSenha").Text = "errada";
+            Assert.NotNull(ProcessarDiretorio());
 
-            Func<string> mensagem = Apoio.LerMensagem();
-            typeof(wsEnvioTISS).GetMethod("btn_Processar_Click", BindingFlags.NonPublic | BindingFlags.Instance)
-                .Invoke(form, new object[] { null, EventArgs.Empty });
-            Application.DoEvents();
-
-            Assert.Null(mensagem());
+            canal.Checked = false;
+            Assert.Null(ProcessarDiretorio());
             string[] linhas = File.ReadAllLines(Path.Combine(Path.GetTempPath(), "xml.txt"));
             Assert.Equal(2, linhas.Length);
             Assert.All(linhas, l => Assert.Contains("<tipoTransacao>mensagemTISS</tipoTransacao>", l));
@@ -123,8 +136,6 @@ namespace Galdador.Testes
             string arquivo = Apoio.MensagemTISS();
             Assert.Equal("O Token deve ser escolhido", galdador.enviarArquivo(arquivo, true, ref msg, "envio_anexo"));
 
-            Apoio.EscolherToken(false);
-            Assert.Equal("Token não escolhido", galdador.listarCerticados());
             Apoio.EscolherToken(true);
             Assert.Equal("Token escolhido", galdador.listarCerticados());
 
@@ -134,6 +145,16 @@ namespace Galdador.Testes
             Assert.Contains("<tipoTransacao>ENVIO_LOTE_GUIAS</tipoTransacao><sequencialTransacao>123</sequencialTransacao>"
                 + "<numeroLote>456</numeroLote><assinado>false</assinado>", galdador.enviarArquivo(arquivo, false, ref msg, "desconhecido"));
             Assert.StartsWith("MensagemTISSInesperada", galdador.enviarArquivo(Apoio.MensagemTISS("outraMensagem"), false, ref msg, ""));
+
+            // Sem a declaração XML a mensagem vai inteira.
+            string semDeclaracao = Apoio.MensagemTISS();
+            File.WriteAllText(semDeclaracao, File.ReadAllLines(semDeclaracao)[1]);
+            Assert.Contains("<numeroLote>456</numeroLote>", galdador.enviarArquivo(semDeclaracao, false, ref msg, ""));
+
+            // Cancelar uma nova escolha desfaz a anterior.
+            Apoio.EscolherToken(false);
+            Assert.Equal("Token não escolhido", galdador.listarCerticados());
+            Assert.Equal("O Token deve ser escolhido", galdador.enviarArquivo(arquivo, false, ref msg, ""));
         }
     }
 }

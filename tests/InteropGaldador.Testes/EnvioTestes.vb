@@ -24,8 +24,10 @@ Public Class EnvioTestes
     End Sub
 
     <Fact>
-    Public Sub EnviarGaldador_versao_desconhecida_e_falha_do_servico_voltam_como_texto()
+    Public Sub EnviarGaldador_sem_declaracao_versao_desconhecida_e_falha_do_servico()
         Dim ws As New GaldadorTISS(New CertificateSelector())
+        EscolherToken()
+        Assert.Contains("<sequencialTransacao>77</sequencialTransacao>", ws.enviarGaldador(MensagemTISS().Split(CChar(vbLf))(1), False, "", "2.02.01"))
         EscolherToken()
         Assert.Equal("Falha ao identificar versão da TISS (3.00.00)", ws.enviarGaldador(MensagemTISS(), False, "", "3.00.00"))
         EscolherToken()
