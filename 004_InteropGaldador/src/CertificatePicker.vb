@@ -28,9 +28,9 @@ Public Class CertificatePicker
 
     Private Sub BtnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOk.Click
         If DgCerts.CurrentRow IsNot Nothing AndAlso DgCerts.CurrentRow.Index >= 0 Then
-            ' The grid row index is used directly as an index into store.Certificates. Grid rows
-            ' must stay in the order LoadingCerts added them.
-            cert = store.Certificates(DgCerts.CurrentRow.Index)
+            ' The row's place in the table, which LoadingCerts filled in store order, whatever
+            ' order the grid shows.
+            cert = store.Certificates(CType(DgCerts.DataSource, DataTable).Rows.IndexOf(CType(DgCerts.CurrentRow.DataBoundItem, DataRowView).Row))
         End If
         ' Reuses the cancel path, so the store and form close the same way whether or not a row
         ' was chosen.
@@ -100,15 +100,15 @@ Public Class CertificatePicker
         Dim j As Integer
 
         i = value.IndexOf("CN=")
-        j = value.IndexOf(",")
+        j = value.IndexOf(",", i + 1)
 
         If j < 0 Then
-            ' With no comma, the first three characters are dropped, e.g. "CN=Root" gives "Root".
-            Return Strings.Right(value, Len(value) - 3)
+            ' With no comma after "CN=", the rest is the name, e.g. "O=X, CN=Root" gives "Root".
+            Return Mid(value, i + 4)
         End If
-        ' Mid is 1-based, so i + 4 is the first character after "CN=". E.g. "CN=Root CA, O=X"
-        ' gives i = 0, j = 10, Mid(value, 4, 7) = "Root CA".
-        Return Mid(value, i + 4, j - 3)
+        ' Mid is 1-based, so i + 4 is the first character after "CN=". E.g. "O=X, CN=Root CA, C=BR"
+        ' gives i = 5, j = 15, Mid(value, 9, 7) = "Root CA".
+        Return Mid(value, i + 4, j - i - 3)
     End Function
 
     Private Structure MyGrid

@@ -289,6 +289,7 @@ Public Class GaldadorTISS
         msgTissZip = Galdador.Utilitario.Utilitario.comprimeMsg(XmlDoc.InnerXml)
 
         msgEnvio.TipoMensagem = br.com.orizonbrasil.wsp.st_tipoTransacao.ENVIO_LOTE_GUIAS
+        If sTransacao <> "" Then msgEnvio.TipoMensagem = [Enum].Parse(msgEnvio.TipoMensagem.GetType(), sTransacao, True)
         msgEnvio.MensagemTissZIP = msgTissZip
 
         ' Service faults are thrown from here to the caller.

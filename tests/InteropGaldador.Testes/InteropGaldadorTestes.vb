@@ -1,6 +1,8 @@
+Imports System.ComponentModel
 Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.InteropServices
+Imports System.Security.Cryptography.X509Certificates
 Imports System.Security.Cryptography.Xml
 Imports System.Windows.Forms
 Imports System.Xml
@@ -71,17 +73,30 @@ Public Class InteropGaldadorTestes
     End Sub
 
     <Fact>
-    Public Sub WithUI_OLD_da_o_certificado_da_linha_ou_Nothing_no_cancelar()
+    Public Sub WithUI_OLD_da_o_certificado_da_linha_em_qualquer_ordem_ou_Nothing_no_cancelar()
         Dim sel As New CertificateSelector()
-        Responder("CertificatePicker", Sub(f)
-                                           Dim grade As DataGridView = CType(f.Controls("DgCerts"), DataGridView)
-                                           For Each linha As DataGridViewRow In grade.Rows
-                                               If CStr(linha.Cells(0).Value) = "Token Galdador" Then grade.CurrentCell = linha.Cells(0)
-                                           Next
-                                           CType(f.Controls("BtnOk"), Button).PerformClick()
-                                       End Sub)
-        Assert.True(sel.WithUI_OLD())
-        Assert.Equal(Token.Thumbprint, sel.GetCertificate().Thumbprint)
+        ' Um segundo certificado no repositório, para que a ordem da grade possa diferir da dele.
+        Dim outro As New X509Certificate2(Path.Combine(Pasta, "servidor.pem"))
+        Dim loja As New X509Store(StoreName.My, StoreLocation.CurrentUser)
+        loja.Open(OpenFlags.ReadWrite)
+        loja.Add(outro)
+        Try
+            For Each direcao As ListSortDirection In {ListSortDirection.Ascending, ListSortDirection.Descending}
+                Responder("CertificatePicker", Sub(f)
+                                                   Dim grade As DataGridView = CType(f.Controls("DgCerts"), DataGridView)
+                                                   grade.Sort(grade.Columns(0), direcao)
+                                                   For Each linha As DataGridViewRow In grade.Rows
+                                                       If CStr(linha.Cells(0).Value) = "Token Galdador" Then grade.CurrentCell = linha.Cells(0)
+                                                   Next
+                                                   CType(f.Controls("BtnOk"), Button).PerformClick()
+                                               End Sub)
+                Assert.True(sel.WithUI_OLD())
+                Assert.Equal(Token.Thumbprint, sel.GetCertificate().Thumbprint)
+            Next
+        Finally
+            loja.Remove(outro)
+            loja.Close()
+        End Try
 
         Responder("CertificatePicker", Sub(f) CType(f.Controls("BtnCancel"), Button).PerformClick())
         Assert.False(sel.WithUI_OLD())

@@ -36,7 +36,7 @@ Namespace br.com.orizonbrasil.wsp
             MyBase.New
             ' This goes through the shadowed setter. The previous URL is still empty here, so the
             ' setter only stores the value.
-            Me.Url = My.MySettings.Default.InteropGaldador_br_com_orizonbrasil_hom_wsp_tissTransmiteMensagemZIP
+            Me.Url = My.MySettings.Default.InteropGaldador_br_com_orizonbrasil_wsp_tissTransmiteMensagemZIP
             ' Default credentials switch on automatically only for localhost on port 1024 or
             ' above.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
