@@ -67,7 +67,6 @@ namespace Galdador.IntegracaoEnvioTISS
 
                 //Instancia a classe
                 ws_MensagemTissZIP wsTiss = new ws_MensagemTissZIP();
-                ws_RespostaMensagemTissZIP wsRespostaTiss = new ws_RespostaMensagemTissZIP();
 
                 //Cliente do webservice
                 tissTransmiteMensagemZIP_PortTypeClient pc = new tissTransmiteMensagemZIP_PortTypeClient();
@@ -94,7 +93,7 @@ namespace Galdador.IntegracaoEnvioTISS
                 wsTiss.MensagemTissZIP = stream_mensagemCompactada;
 
                 //Envia mensagem TISS
-                wsRespostaTiss = pc.tissTransmiteMensagemZIP_Operation(wsTiss);
+                ws_RespostaMensagemTissZIP wsRespostaTiss = pc.tissTransmiteMensagemZIP_Operation(wsTiss);
 
                 // Throws if the reply carries no body or no result, since neither is checked for
                 // null.

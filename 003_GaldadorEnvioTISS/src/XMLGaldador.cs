@@ -116,10 +116,9 @@ namespace Galdador.EnvioTISS
             }
 
 
-            string Resultado = "";
             try
             {
-                 Resultado = IntegracaoEnvioTISS.IntegracaoEnvioTISS._envioTISS(strXML, tipoTransacao, null, certToken, false, true, false, true, blAssina, false);
+                 return IntegracaoEnvioTISS.IntegracaoEnvioTISS._envioTISS(strXML, tipoTransacao, null, certToken, false, true, false, true, blAssina, false);
             }
             catch (Exception e)
             {
@@ -128,8 +127,6 @@ namespace Galdador.EnvioTISS
                 // return type.
                 return e.Message;
             }
-
-            return Resultado;
 
         }
 

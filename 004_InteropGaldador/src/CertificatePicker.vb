@@ -57,8 +57,6 @@ Public Class CertificatePicker
 
         DgCerts.DataSource = oDT
 
-        Dim storePer As New StorePermission(StorePermissionFlags.AllFlags)
-
         ' Kept in a field because BtnOk_Click reads certificates from it after loading.
         store = New X509Store(StoreName.My, StoreLocation.CurrentUser)
 

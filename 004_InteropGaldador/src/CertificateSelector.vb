@@ -51,7 +51,6 @@ Public Class CertificateSelector
     End Function
 
     Public Function BySerialNumber(ByVal serialNumber As String) As Boolean
-        Dim StorePer As New System.Security.Permissions.StorePermission(System.Security.Permissions.StorePermissionFlags.AllFlags)
         Dim oStore As X509Store = New X509Store(StoreName.My, StoreLocation.CurrentUser)
         Cert = Nothing
         Dim dtAtual As DateTime = DateTime.Now

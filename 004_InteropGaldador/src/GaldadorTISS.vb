@@ -67,7 +67,6 @@ Public Class GaldadorTISS
 
             Dim wsClient As New br.com.orizonbrasil.wsp.tissTransmiteMensagemZIP
             Dim msgTiss As New br.com.orizonbrasil.wsp.ws_MensagemTissZIP
-            Dim ReplyTiss As New br.com.orizonbrasil.wsp.ws_RespostaMensagemTissZIP
             Dim msgTissZip As byte()
             msgTissZip = compactarArquivo(xmlIn)
 
@@ -76,7 +75,7 @@ Public Class GaldadorTISS
             msgTiss.MensagemTissZIP = msgTissZip
             msgTiss.TipoMensagem = br.com.orizonbrasil.wsp.st_tipoTransacao.ENVIO_LOTE_GUIAS
 
-            ReplyTiss = wsClient.tissTransmiteMensagemZIP_Operation(msgTiss)
+            wsClient.tissTransmiteMensagemZIP_Operation(msgTiss)
 
             Return True
         Catch ex As Exception
@@ -234,7 +233,6 @@ Public Class GaldadorTISS
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp.ws_MensagemTissZIP
-                msgResposta = New br.com.orizonbrasil.wsp.ws_RespostaMensagemTissZIP
                 os = New br.com.orizonbrasil.wsp.tissTransmiteMensagemZIP()
 
                 ' This sets the inherited url field only; os is never given it and keeps the Url
@@ -245,7 +243,6 @@ Public Class GaldadorTISS
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp._20202.ws_MensagemTissZIP
-                msgResposta = New br.com.orizonbrasil.wsp._20202.ws_RespostaMensagemTissZIP
                 os = New br.com.orizonbrasil.wsp._20202.tissTransmiteMensagemZIP()
                 url = "https://wsp.orizonbrasil.com.br:6200/tissTransmiteMensagemZIP/v20202"
 
@@ -254,7 +251,6 @@ Public Class GaldadorTISS
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp._20203.ws_MensagemTissZIP
-                msgResposta = New br.com.orizonbrasil.wsp._20203.ws_RespostaMensagemTissZIP
                 os = New br.com.orizonbrasil.wsp._20203.tissTransmiteMensagemZIP()
                 url = "https://wsp.orizonbrasil.com.br:6200/tissTransmiteMensagemZIP/v20203"
 
