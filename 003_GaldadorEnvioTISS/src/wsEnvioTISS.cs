@@ -189,11 +189,11 @@ namespace Galdador.EnvioTISS
                  FileInfo[] files = myDir.GetFiles();
                  for (int i = 0; i < files.Length; i++)
                  {
-                     String FilesXml = Path.Combine(tbPathDiretorio.Text, files[i].Name);
+                     String fileXml = Path.Combine(tbPathDiretorio.Text, files[i].Name);
                      // Makes one service call per file, in the order GetFiles returns them. An
                      // exception on any file stops the loop, and no result file is written for
                      // that run.
-                     retornoDir = Galdador.IntegracaoEnvioTISS.IntegracaoEnvioTISS._envioTISS(FilesXml,
+                     retornoDir = Galdador.IntegracaoEnvioTISS.IntegracaoEnvioTISS._envioTISS(fileXml,
                                 (wsEnvioTISSZip.st_tipoTransacao)cbDirProtocolo.SelectedItem, certFiles, certToken,
                                 chkCertificadoCanal.Checked, chkTokenCanal.Checked,
                                 chkCertificadoAssinar.Checked, chkTokenAssinatura.Checked, chkArqDsig.Checked,
@@ -297,9 +297,9 @@ namespace Galdador.EnvioTISS
                 String retorno;
                 // The single response is saved with an .xml name so the embedded browser opens it
                 // as XML. The file is overwritten on each send.
-                String pathTxt = Path.GetTempPath() + "xml.xml";
-                if (File.Exists(pathTxt)) 
-                    File.Delete(pathTxt);
+                String pathXml = Path.GetTempPath() + "xml.xml";
+                if (File.Exists(pathXml)) 
+                    File.Delete(pathXml);
                 // tbArquivo.Text is not checked before the call. If no file was chosen, an empty
                 // path is passed on.
                 retorno = Galdador.IntegracaoEnvioTISS.IntegracaoEnvioTISS._envioTISS( tbArquivo.Text,
@@ -308,8 +308,8 @@ namespace Galdador.EnvioTISS
                     chkCertificadoAssinar.Checked, chkTokenAssinatura.Checked, chkArqDsig.Checked,
                     chkDirDsig.Checked);
            
-                File.WriteAllText(pathTxt, retorno);
-                webResult.Url = new Uri(pathTxt);
+                File.WriteAllText(pathXml, retorno);
+                webResult.Url = new Uri(pathXml);
          
 
             } catch (Exception ex)

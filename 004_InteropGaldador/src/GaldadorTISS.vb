@@ -211,7 +211,7 @@ Public Class GaldadorTISS
 
     End Function
     ''' <summary>
-    ''' The version string selects the proxy types and endpoint. With Option Strict Off, os,
+    ''' The version string selects the proxy types and endpoint. With Option Strict Off, wsClient,
     ''' msgEnvio and msgResposta are late bound, so member names are only checked at run time.
     ''' </summary>
     Public Function enviarXML(ByVal msgTISS As String, _
@@ -221,7 +221,7 @@ Public Class GaldadorTISS
 
         Galdador.CertificadoAutoGerado.CertificadoAutoGerado.ValidaCeriticadoAutoGerador()
 
-        Dim os As Object
+        Dim wsClient As Object
 
         Dim msgEnvio As Object
         Dim msgResposta As Object
@@ -233,17 +233,17 @@ Public Class GaldadorTISS
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp.ws_MensagemTissZIP
-                os = New br.com.orizonbrasil.wsp.tissTransmiteMensagemZIP()
+                wsClient = New br.com.orizonbrasil.wsp.tissTransmiteMensagemZIP()
 
-                ' This sets the inherited url field only; os is never given it and keeps the Url
-                ' its own constructor assigned.
+                ' This sets the inherited url field only; wsClient is never given it and keeps the
+                ' Url its own constructor assigned.
                 url = "https://wsp.orizonbrasil.com.br:6200/tissTransmiteMensagemZIP/v20201"
 
             Case "2.02.02"
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp._20202.ws_MensagemTissZIP
-                os = New br.com.orizonbrasil.wsp._20202.tissTransmiteMensagemZIP()
+                wsClient = New br.com.orizonbrasil.wsp._20202.tissTransmiteMensagemZIP()
                 url = "https://wsp.orizonbrasil.com.br:6200/tissTransmiteMensagemZIP/v20202"
 
 
@@ -251,20 +251,20 @@ Public Class GaldadorTISS
 
 
                 msgEnvio = New br.com.orizonbrasil.wsp._20203.ws_MensagemTissZIP
-                os = New br.com.orizonbrasil.wsp._20203.tissTransmiteMensagemZIP()
+                wsClient = New br.com.orizonbrasil.wsp._20203.tissTransmiteMensagemZIP()
                 url = "https://wsp.orizonbrasil.com.br:6200/tissTransmiteMensagemZIP/v20203"
 
 
         End Select
 
-        ' An unrecognised version leaves os as Nothing, so the caller gets an error message
+        ' An unrecognised version leaves wsClient as Nothing, so the caller gets an error message
         ' instead of an exception.
-        If os Is Nothing Then
+        If wsClient Is Nothing Then
             Return "Falha ao identificar versão da TISS (" & versaoTISS & ")"
         End If
 
         'Adiciona certificado ao WS
-        os.ClientCertificates.Add(xToken)
+        wsClient.ClientCertificates.Add(xToken)
 
         XmlDoc = New System.Xml.XmlDocument()
         ' With no resolver, no external DTDs or entities are fetched. Whitespace is preserved so
@@ -289,7 +289,7 @@ Public Class GaldadorTISS
         msgEnvio.MensagemTissZIP = msgTissZip
 
         ' Service faults are thrown from here to the caller.
-        msgResposta = os.tissTransmiteMensagemZIP_Operation(msgEnvio)
+        msgResposta = wsClient.tissTransmiteMensagemZIP_Operation(msgEnvio)
 
 
         Return Galdador.Utilitario.Utilitario.descomprimeMsg(msgResposta.RespostaMensagemTissZIP)
