@@ -19,7 +19,7 @@ done
 acao="$1"; shift
 case "$acao" in
   test) dotnet test Galdador.slnx --no-build -nologo ;;
-  start) mono 003_GaldadorEnvioTISS/src/bin/Debug/net48/EnvioTISS.exe ;;
-  exemplo) mono 004_InteropGaldador/exemplo/bin/Debug/net48/ExemploHost.exe "$@" ;;
+  start) mono Galdador.EnvioTISS/bin/Debug/net48/EnvioTISS.exe ;;
+  exemplo) mono ExemploHost/bin/Debug/net48/ExemploHost.exe "$@" ;;
   *) echo "uso: $0 test|start|exemplo ..." >&2; exit 2 ;;
 esac
